@@ -1,0 +1,30 @@
+Public Class Finished
+
+    ''' <summary>
+    ''' Shared, so other code can set the prompt text before this form is shown.
+    ''' </summary>
+    Public Shared RestartMsg As String = String.Empty
+
+    Private Sub RestartButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestartButton.Click
+        ' When FrameInstalled is not True, the button only closes the form.
+        If Form1.FrameInstalled = True Then
+
+            Dim restart As MsgBoxResult = MsgBox(RestartMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question)
+            Dim r As New Process
+            r.StartInfo.FileName = "shutdown.exe"
+            r.StartInfo.Arguments = "/l"
+            r.StartInfo.CreateNoWindow = True
+            r.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+            If restart = MsgBoxResult.Yes Then
+                ' "shutdown.exe /l" logs off the current user; it does not restart the machine.
+                Process.Start("shutdown.exe", "/l")
+            End If
+        End If
+        ' Reached on every path, including a No answer.
+        Me.Close()
+    End Sub
+
+    Private Sub Finished_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+    End Sub
+End Class
