@@ -108,6 +108,11 @@ Public Class Form1
         SherpaUninstallerC.SetValue("", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe""")
         CreateShortCut(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe", Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Sherpa Bee", _
                        Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee")
+        Dim IsOld As Boolean = False
+        If IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee") Then
+            My.Computer.FileSystem.DeleteDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee", FileIO.DeleteDirectoryOption.DeleteAllContents)
+            IsOld = True
+        End If
         If IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee") = False Then
             IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee")
         End If
@@ -115,11 +120,6 @@ Public Class Form1
                        Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee", "Sherpa Bee", Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee")
         CreateShortCut(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe", _
                        Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee", "Uninstall Sherpa Bee", Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee")
-        Dim IsOld As Boolean = False
-        If IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee") Then
-            My.Computer.FileSystem.DeleteDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & "\Sherpa Bee", FileIO.DeleteDirectoryOption.DeleteAllContents)
-            IsOld = True
-        End If
         If IO.Directory.Exists("C:\NorleRio") Then
             My.Computer.FileSystem.DeleteDirectory("C:\NorleRio", FileIO.DeleteDirectoryOption.DeleteAllContents)
             IsOld = True
@@ -185,7 +185,7 @@ Public Class Form1
     End Sub
 
     Private Sub CheckFramework()
-        FrameWorkDownloader.DownloadFileAsync(New Uri("https://download.microsoft.com/download/7/9/3/7930C207-5EA6-4246-A8F2-1B7D3E5BC090/WindowsServer2003.WindowsXP-KB988330-x86-ENU.exe"), IO.Path.GetTempPath() & "Framework.exe")
+        FrameWorkDownloader.DownloadFileAsync(New Uri(My.Settings.FrameworkUrl), IO.Path.GetTempPath() & "Framework.exe")
     End Sub
 
     Private Sub InstallFramework()
@@ -206,7 +206,7 @@ Public Class Form1
         If IO.File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe") Then
             IO.File.Delete(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe")
         End If
-        SherpaDownloader.DownloadFileAsync(New Uri("https://downloads.example/Sherpa%20Bee/General/Stable/Sherpa%20Bee.exe"), Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe")
+        SherpaDownloader.DownloadFileAsync(New Uri(My.Settings.SherpaUrl), Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe")
     End Sub
 
     Private Sub InvisibleMarker_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvisibleMarker.Tick
@@ -239,7 +239,7 @@ Public Class Form1
 
     Private Sub EndTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndTimer.Tick
         EndTimer.Enabled = False
-        Sherpa_Bee_Launch_Form.Show()
+        Finished.Show()
         Me.Close()
     End Sub
 

@@ -19,13 +19,13 @@ Public Class SetLanguage
         ' The argument here is the same one the designer uses for EnglishLink.Text, so the
         ' Language value and the link caption come from one call.
         Form1.Language = CallerIntegrityGuard.bd(1990102339)
-        Form1.ActionButton.Text = CallerIntegrityGuard.bd(1990102959)
-        Form1.StatusLabel.Text = CallerIntegrityGuard.bd(1990102969)
+        Form1.IBut.Text = CallerIntegrityGuard.bd(1990102959)
+        Form1.INLabel.Text = CallerIntegrityGuard.bd(1990102969)
         Form1.Text = CallerIntegrityGuard.bd(1990102870)
         ' Form1 and Finished get their window titles from one argument, so both windows always
         ' carry the same caption for a given language.
         Finished.Text = CallerIntegrityGuard.bd(1990102870)
-        Form1.WaitLabel.Text = CallerIntegrityGuard.bd(1990102903)
+        Form1.WaitAWhile.Text = CallerIntegrityGuard.bd(1990102903)
         Finished.TitleLabel.Text = CallerIntegrityGuard.bd(1990102823)
         Finished.BodyLabel.Text = CallerIntegrityGuard.bd(1990102722)
         Finished.RestartButton.Text = CallerIntegrityGuard.bd(1990102593)
@@ -40,11 +40,11 @@ Public Class SetLanguage
         ' The steps follow the English handler's order: Language first, then the texts of Form1
         ' and Finished, and only then Show and Close.
         Form1.Language = CallerIntegrityGuard.bd(1990102528)
-        Form1.ActionButton.Text = CallerIntegrityGuard.bd(1990102547)
-        Form1.StatusLabel.Text = CallerIntegrityGuard.bd(1990102563)
+        Form1.IBut.Text = CallerIntegrityGuard.bd(1990102547)
+        Form1.INLabel.Text = CallerIntegrityGuard.bd(1990102563)
         Form1.Text = CallerIntegrityGuard.bd(1990102589)
         Finished.Text = CallerIntegrityGuard.bd(1990102589)
-        Form1.WaitLabel.Text = CallerIntegrityGuard.bd(1990103523)
+        Form1.WaitAWhile.Text = CallerIntegrityGuard.bd(1990103523)
         Finished.TitleLabel.Text = CallerIntegrityGuard.bd(1990103462)
         Finished.BodyLabel.Text = CallerIntegrityGuard.bd(1990103362)
         Finished.RestartButton.Text = CallerIntegrityGuard.bd(1990103277)
@@ -56,11 +56,11 @@ Public Class SetLanguage
         ' Every argument in this handler is used nowhere else in the class, so changing the German
         ' texts affects no other language.
         Form1.Language = CallerIntegrityGuard.bd(1990103130)
-        Form1.ActionButton.Text = CallerIntegrityGuard.bd(1990103141)
-        Form1.StatusLabel.Text = CallerIntegrityGuard.bd(1990103162)
+        Form1.IBut.Text = CallerIntegrityGuard.bd(1990103141)
+        Form1.INLabel.Text = CallerIntegrityGuard.bd(1990103162)
         Form1.Text = CallerIntegrityGuard.bd(1990103060)
         Finished.Text = CallerIntegrityGuard.bd(1990103060)
-        Form1.WaitLabel.Text = CallerIntegrityGuard.bd(1990103093)
+        Form1.WaitAWhile.Text = CallerIntegrityGuard.bd(1990103093)
         Finished.TitleLabel.Text = CallerIntegrityGuard.bd(1990104044)
         Finished.BodyLabel.Text = CallerIntegrityGuard.bd(1990103961)
         Finished.RestartButton.Text = CallerIntegrityGuard.bd(1990103855)
@@ -70,13 +70,13 @@ Public Class SetLanguage
     End Sub
     Private Sub ItalianLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ItalianLink.LinkClicked
         Form1.Language = CallerIntegrityGuard.bd(1990103690)
-        Form1.ActionButton.Text = CallerIntegrityGuard.bd(1990103700)
+        Form1.IBut.Text = CallerIntegrityGuard.bd(1990103700)
         ' The status text and both window titles reuse the English handler's arguments, so any
         ' change to those calls alters the Italian and English results together.
-        Form1.StatusLabel.Text = CallerIntegrityGuard.bd(1990102969)
+        Form1.INLabel.Text = CallerIntegrityGuard.bd(1990102969)
         Form1.Text = CallerIntegrityGuard.bd(1990102870)
         Finished.Text = CallerIntegrityGuard.bd(1990102870)
-        Form1.WaitLabel.Text = CallerIntegrityGuard.bd(1990103723)
+        Form1.WaitAWhile.Text = CallerIntegrityGuard.bd(1990103723)
         Finished.TitleLabel.Text = CallerIntegrityGuard.bd(1990103673)
         Finished.BodyLabel.Text = CallerIntegrityGuard.bd(1990103578)
         Finished.RestartButton.Text = CallerIntegrityGuard.bd(1990104477)
@@ -88,11 +88,11 @@ Public Class SetLanguage
         ' The Portuguese handler sets the same ten values as the English, French and German
         ' handlers, each from its own argument.
         Form1.Language = CallerIntegrityGuard.bd(1990104436)
-        Form1.ActionButton.Text = CallerIntegrityGuard.bd(1990099040)
-        Form1.StatusLabel.Text = CallerIntegrityGuard.bd(1990104331)
+        Form1.IBut.Text = CallerIntegrityGuard.bd(1990099040)
+        Form1.INLabel.Text = CallerIntegrityGuard.bd(1990104331)
         Form1.Text = CallerIntegrityGuard.bd(1990104359)
         Finished.Text = CallerIntegrityGuard.bd(1990104359)
-        Form1.WaitLabel.Text = CallerIntegrityGuard.bd(1990104263)
+        Form1.WaitAWhile.Text = CallerIntegrityGuard.bd(1990104263)
         Finished.TitleLabel.Text = CallerIntegrityGuard.bd(1990104317)
         Finished.BodyLabel.Text = CallerIntegrityGuard.bd(1990104220)
         Finished.RestartButton.Text = CallerIntegrityGuard.bd(1990104113)

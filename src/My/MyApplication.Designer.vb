@@ -17,7 +17,7 @@ Namespace My
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.Sherpa_Bee_1._1_Installer.My.Forms.Form1
+            Me.MainForm = Global.Sherpa_Bee_1._1_Installer.My.Forms.SetLanguage
         End Sub
     End Class
 End Namespace

@@ -42,5 +42,39 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://download.microsoft.com/download/7/9/3/7930C207-5EA6-4246-A8F2-1B7D3E5BC090/WindowsServer2003.WindowsXP-KB988330-x86-ENU.exe")>  _
+        Public ReadOnly Property FrameworkUrl() As String
+            Get
+                Return CType(Me("FrameworkUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://downloads.example/Sherpa%20Bee/General/Stable/Sherpa%20Bee.exe")>  _
+        Public ReadOnly Property SherpaUrl() As String
+            Get
+                Return CType(Me("SherpaUrl"),String)
+            End Get
+        End Property
     End Class
+End Namespace
+
+Namespace My
+    
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.Sherpa_Bee_1._1_Installer.My.MySettings
+            Get
+                Return Global.Sherpa_Bee_1._1_Installer.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
