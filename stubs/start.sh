@@ -12,7 +12,7 @@ cp "$standin" "$www/Framework.exe"
 cp "$standin" "$www/Sherpa Bee.exe"
 cp "$standin" "$out/shutdown.exe"
 port=$(python3 -c 'import socket; s = socket.socket(); s.bind(("127.0.0.1", 0)); print(s.getsockname()[1])')
-python3 -m http.server "$port" --bind 127.0.0.1 --directory "$www" 2>/dev/null &
+python3 -m http.server "$port" --bind 127.0.0.1 --directory "$www" >/dev/null 2>&1 &
 server=$!
 trap 'kill $server; rm -rf "$www"' EXIT
 sed -i -e "/name=\"FrameworkUrl\"/{n;s#<value>.*</value>#<value>http://127.0.0.1:$port/Framework.exe</value>#}" \
