@@ -9,15 +9,15 @@ Public Class Finished
         ' When FrameInstalled is not True, the button only closes the form.
         If Form1.FrameInstalled = True Then
 
-            Dim restart As MsgBoxResult = MsgBox(RestartMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question)
+            Dim restart As MsgBoxResult = MsgBox(RestartMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
             Dim r As New Process
             r.StartInfo.FileName = "shutdown.exe"
-            r.StartInfo.Arguments = "/l"
+            r.StartInfo.Arguments = "/r"
             r.StartInfo.CreateNoWindow = True
             r.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             If restart = MsgBoxResult.Yes Then
-                ' "shutdown.exe /l" logs off the current user; it does not restart the machine.
-                Process.Start("shutdown.exe", "/l")
+                ' "shutdown.exe /r" restarts the machine.
+                Process.Start("shutdown.exe", "/r")
             End If
         End If
         ' Reached on every path, including a No answer.

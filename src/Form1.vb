@@ -11,7 +11,7 @@ Public Class Form1
     Public Shared FrameInstalled As Boolean = False
     Public Shared Language As String = String.Empty
     Private Declare Function GetMenuItemCount Lib "user32" (ByVal hWnd As IntPtr) As Integer
-    Private Declare Function RemoveMenu Lib "user32" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Long) As IntPtr
+    Private Declare Function RemoveMenu Lib "user32" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Integer) As IntPtr
     Private Declare Function GetSystemMenu Lib "user32" (ByVal hWnd As IntPtr, ByVal bRevert As Boolean) As IntPtr
     Private Declare Function DrawMenuBar Lib "user32" (ByVal hWnd As IntPtr) As Boolean
 
@@ -77,9 +77,9 @@ Public Class Form1
         File.WriteAllBytes(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Newtonsoft.Json.dll", EmbeddedFiles.Newtonsoft_Json)
         Dim SherpaRegistry As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\Sherpa Bee")
         SherpaRegistry.SetValue("DisplayName", "Sherpa Bee", Microsoft.Win32.RegistryValueKind.String)
-        SherpaRegistry.SetValue("DisplayIcon", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe", Microsoft.Win32.RegistryValueKind.String)
+        SherpaRegistry.SetValue("DisplayIcon", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe""", Microsoft.Win32.RegistryValueKind.String)
         SherpaRegistry.SetValue("Publisher", "NorleRio", Microsoft.Win32.RegistryValueKind.String)
-        SherpaRegistry.SetValue("UninstallString", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\", Microsoft.Win32.RegistryValueKind.String)
+        SherpaRegistry.SetValue("UninstallString", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe""", Microsoft.Win32.RegistryValueKind.String)
         SherpaRegistry.SetValue("InstallLocation", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\", Microsoft.Win32.RegistryValueKind.String)
         Dim SherpaExtA As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey(".sherpa")
         SherpaExtA.SetValue("", "SherpaFile", Microsoft.Win32.RegistryValueKind.String)
@@ -150,7 +150,8 @@ Public Class Form1
                         Dim n5 As XmlElement = xmlDocM.CreateElement("Path")
                         n5.InnerText = Items(0)
                         Dim n_ As XmlElement = xmlDocM.CreateElement("Command")
-                        n_.InnerText = Encrypt(OldDecrypt(Items(1), "OLD_DECRYPT_KEY_PLACEHOLDER"), "ENCRYPTION_PASSPHRASE_PLACEHOLDER")
+                        Dim OldCommand As String = OldDecrypt(Items(1), "OLD_DECRYPT_KEY_PLACEHOLDER")
+                        If OldCommand <> String.Empty Then n_.InnerText = Encrypt(OldCommand, "ENCRYPTION_PASSPHRASE_PLACEHOLDER")
                         Dim n6 As XmlElement = xmlDocM.CreateElement("LaunchConditions")
                         n6.InnerText = String.Empty
                         Dim n7 As XmlElement = xmlDocM.CreateElement("AutoStart")
@@ -166,7 +167,7 @@ Public Class Form1
                 Next
                 xmlDocM.Save(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Samples.sherpa")
             End If
-            If IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\My Samples") = False Then
+            If IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\My Samples") = False AndAlso IO.Directory.Exists(ReadIni(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Settings.xsettings", "ROOTSAMPLEPATH")) Then
                 My.Computer.FileSystem.MoveDirectory(ReadIni(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Settings.xsettings", "ROOTSAMPLEPATH"), Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\My Samples")
             End If
             If IO.File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Launch.ini") Then
@@ -220,6 +221,11 @@ Public Class Form1
     End Sub
 
     Private Sub FrameWorkDownloader_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles FrameWorkDownloader.DownloadFileCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
+            Me.Close()
+            Return
+        End If
         InstallFramework()
     End Sub
 
@@ -228,6 +234,11 @@ Public Class Form1
     End Sub
 
     Private Sub SherpaDownloader_DownloadFileCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles SherpaDownloader.DownloadFileCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
+            Me.Close()
+            Return
+        End If
         EndInstall()
     End Sub
 
@@ -283,7 +294,7 @@ Public Class Form1
             outpuA = encoding.GetString(ms.ToArray)
         Catch ex As Exception
             MsgBox("Can't decrypt with given key", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "SQLite Database Encryption Management")
-            outpuA = ex.Message
+            outpuA = String.Empty
         End Try
         Return outpuA
     End Function

@@ -68,7 +68,6 @@ Public Class InstallTests
 
     <Fact>
     Public Sub InstallWhereNoSherpaBeeIsRegisteredRunsTheFrameworkAndConfiguresAll()
-        IO.Directory.CreateDirectory(MySamples)
         RunUi(Sub()
                   Dim sherpaDownloaded As Boolean = False
                   Dim output As String = Install(Sub(exists) sherpaDownloaded = exists)
@@ -77,6 +76,8 @@ Public Class InstallTests
                   Assert.True(Form1.FrameInstalled)
                   Assert.True(sherpaDownloaded)
                   Assert.Equal("Sherpa Bee", Registry.LocalMachine.OpenSubKey(UninstallKey).GetValue("DisplayName"))
+                  Assert.Equal("""" & InstallFolder & "\Uninstall.exe""", Registry.LocalMachine.OpenSubKey(UninstallKey).GetValue("UninstallString"))
+                  Assert.Equal("""" & InstallFolder & "\Uninstall.exe""", Registry.LocalMachine.OpenSubKey(UninstallKey).GetValue("DisplayIcon"))
                   Assert.Equal("SherpaFile", Registry.ClassesRoot.OpenSubKey(".sherpa").GetValue(""))
                   Assert.Equal("Sherpa Macro", Registry.ClassesRoot.OpenSubKey("SherpaMacro").GetValue(""))
                   Assert.Equal("""" & InstallFolder & "\Sherpa Bee.exe"",0", Registry.ClassesRoot.OpenSubKey("Sherpa Bee.exe\DefaultIcon").GetValue(""))
@@ -91,7 +92,6 @@ Public Class InstallTests
 
     <Fact>
     Public Sub InstallWhereSherpaBeeIsRegisteredSkipsTheFramework()
-        IO.Directory.CreateDirectory(MySamples)
         Registry.LocalMachine.CreateSubKey(UninstallKey).Close()
         Form1.FrameInstalled = False
         RunUi(Sub()
@@ -117,6 +117,25 @@ Public Class InstallTests
         End Using
     End Function
 
+    <Theory>
+    <InlineData("FrameworkUrl")>
+    <InlineData("SherpaUrl")>
+    Public Sub AFailedDownloadIsShownAndNothingIsConfigured(ByVal url As String)
+        My.Settings(url) = My.Settings(url).Replace(".exe", ".missing")
+        RunUi(Sub()
+                  Dim asked As Timer = AnswerMessageBox("OK")
+                  My.Forms.SetLanguage.Show()
+                  ClickLink(My.Forms.SetLanguage.EnglishLink)
+                  Dim form As Form1 = My.Forms.Form1
+                  form.IBut.PerformClick()
+                  PumpUntil(Function() form.IsDisposed)
+                  Assert.Contains("404", CStr(asked.Tag))
+                  Assert.False(My.Forms.Finished.Visible)
+              End Sub)
+        Assert.Null(Registry.LocalMachine.OpenSubKey(UninstallKey))
+        Assert.False(IO.File.Exists(DesktopShortcut))
+    End Sub
+
     <Fact>
     Public Sub UpgradeCarriesTheOldSampleListAndFolderOver()
         Registry.LocalMachine.CreateSubKey(UninstallKey).Close()
@@ -140,7 +159,7 @@ Public Class InstallTests
         Assert.Equal({"ManualSearch|Alpha|Alpha||", "AutomaticSearch|Beta|Beta||", "AutomaticSearch|Gamma|Gamma||"},
                      items.Cast(Of Xml.XmlNode).Select(Function(i) String.Join("|", i("Type").InnerText, i("Name").InnerText, i("Path").InnerText, i("LaunchConditions").InnerText, i("AutoStart").InnerText)))
         Assert.Equal("run alpha", Decrypt(items(0)("Command").InnerText))
-        Assert.Equal(Assert.Throws(Of FormatException)(Function() Convert.FromBase64String("not base64")).Message, Decrypt(items(1)("Command").InnerText))
+        Assert.Equal("", items(1)("Command").InnerText)
         Assert.Equal("run gamma", Decrypt(items(2)("Command").InnerText))
         Assert.True(IO.File.Exists(MySamples & "/a.sample"))
         Assert.False(IO.Directory.Exists(oldSamples))
@@ -161,14 +180,14 @@ Public Class InstallTests
     End Sub
 
     <Fact>
-    Public Sub FinishedAfterAFrameworkInstallLogsOffOnYes()
+    Public Sub FinishedAfterAFrameworkInstallRestartsOnYes()
         Form1.FrameInstalled = True
         RunUi(Sub()
                   Dim done As Finished = My.Forms.Finished
                   done.Show()
                   AnswerMessageBox("Yes")
-                  Dim output As String = ChildOutput(AddressOf done.RestartButton.PerformClick, "shutdown.exe /l")
-                  Assert.Contains("shutdown.exe /l", output)
+                  Dim output As String = ChildOutput(AddressOf done.RestartButton.PerformClick, "shutdown.exe /r")
+                  Assert.Contains("shutdown.exe /r", output)
                   Assert.True(done.IsDisposed)
               End Sub)
     End Sub
