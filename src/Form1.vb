@@ -26,7 +26,7 @@ Public Class Form1
     Friend WithEvents FrameWorkDownloader As WebClient = New WebClient
     Friend WithEvents SherpaDownloader As WebClient = New WebClient
     Private SherpaInstaller As Process
-    Dim Values() As Byte = Encoding.ASCII.GetBytes("ENCRYPTION_SALT_PLACEHOLDER")
+    Dim Salt() As Byte = Encoding.ASCII.GetBytes("ENCRYPTION_SALT_PLACEHOLDER")
 
     Private Sub IBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IBut.Click
         DisableCloseButton(Me.Handle)
@@ -130,42 +130,42 @@ Public Class Form1
         End If
         If IsOld Then
             If IO.File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Samples.sherpa") Then
-                Dim xmlDocM As XmlDocument = New XmlDocument
-                Dim NMain As XmlElement = xmlDocM.CreateElement("Samples")
-                xmlDocM.AppendChild(NMain)
-                Dim xF As String = My.Computer.FileSystem.ReadAllText(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Samples.sherpa")
-                For Each item In xF.Split(vbCrLf)
+                Dim SamplesDoc As XmlDocument = New XmlDocument
+                Dim SamplesNode As XmlElement = SamplesDoc.CreateElement("Samples")
+                SamplesDoc.AppendChild(SamplesNode)
+                Dim OldSamples As String = My.Computer.FileSystem.ReadAllText(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Samples.sherpa")
+                For Each item In OldSamples.Split(vbCrLf)
                     If item <> vbCrLf And item <> vbLf Then
                         Dim Items As String() = Split(item, "|")
                         Items(0) = Items(0).Trim
-                        Dim n0 As XmlElement = xmlDocM.CreateElement("item")
-                        Dim ns As XmlElement = xmlDocM.CreateElement("Type")
+                        Dim ItemNode As XmlElement = SamplesDoc.CreateElement("item")
+                        Dim TypeNode As XmlElement = SamplesDoc.CreateElement("Type")
                         If Items(2) = "ManualSearch" Then
-                            ns.InnerText = "ManualSearch"
+                            TypeNode.InnerText = "ManualSearch"
                         ElseIf Items(2) = "AutomaticSearch" Then
-                            ns.InnerText = "AutomaticSearch"
+                            TypeNode.InnerText = "AutomaticSearch"
                         End If
-                        Dim nc As XmlElement = xmlDocM.CreateElement("Name")
-                        nc.InnerText = Items(0)
-                        Dim n5 As XmlElement = xmlDocM.CreateElement("Path")
-                        n5.InnerText = Items(0)
-                        Dim n_ As XmlElement = xmlDocM.CreateElement("Command")
+                        Dim NameNode As XmlElement = SamplesDoc.CreateElement("Name")
+                        NameNode.InnerText = Items(0)
+                        Dim PathNode As XmlElement = SamplesDoc.CreateElement("Path")
+                        PathNode.InnerText = Items(0)
+                        Dim CommandNode As XmlElement = SamplesDoc.CreateElement("Command")
                         Dim OldCommand As String = OldDecrypt(Items(1), "OLD_DECRYPT_KEY_PLACEHOLDER")
-                        If OldCommand <> String.Empty Then n_.InnerText = Encrypt(OldCommand, "ENCRYPTION_PASSPHRASE_PLACEHOLDER")
-                        Dim n6 As XmlElement = xmlDocM.CreateElement("LaunchConditions")
-                        n6.InnerText = String.Empty
-                        Dim n7 As XmlElement = xmlDocM.CreateElement("AutoStart")
-                        n7.InnerText = String.Empty
-                        NMain.AppendChild(n0)
-                        n0.AppendChild(ns)
-                        n0.AppendChild(nc)
-                        n0.AppendChild(n5)
-                        n0.AppendChild(n_)
-                        n0.AppendChild(n6)
-                        n0.AppendChild(n7)
+                        If OldCommand <> String.Empty Then CommandNode.InnerText = Encrypt(OldCommand, "ENCRYPTION_PASSPHRASE_PLACEHOLDER")
+                        Dim LaunchConditionsNode As XmlElement = SamplesDoc.CreateElement("LaunchConditions")
+                        LaunchConditionsNode.InnerText = String.Empty
+                        Dim AutoStartNode As XmlElement = SamplesDoc.CreateElement("AutoStart")
+                        AutoStartNode.InnerText = String.Empty
+                        SamplesNode.AppendChild(ItemNode)
+                        ItemNode.AppendChild(TypeNode)
+                        ItemNode.AppendChild(NameNode)
+                        ItemNode.AppendChild(PathNode)
+                        ItemNode.AppendChild(CommandNode)
+                        ItemNode.AppendChild(LaunchConditionsNode)
+                        ItemNode.AppendChild(AutoStartNode)
                     End If
                 Next
-                xmlDocM.Save(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Samples.sherpa")
+                SamplesDoc.Save(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Samples.sherpa")
             End If
             If IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\My Samples") = False AndAlso IO.Directory.Exists(ReadIni(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Settings.xsettings", "ROOTSAMPLEPATH")) Then
                 My.Computer.FileSystem.MoveDirectory(ReadIni(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Settings.xsettings", "ROOTSAMPLEPATH"), Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\My Samples")
@@ -279,7 +279,7 @@ Public Class Form1
     Public Function OldDecrypt(ByVal strText As String, ByVal sDecrKey As String) As String
         Dim byKey() As Byte = New Byte(7) {0, 0, 0, 0, 0, 0, 0, 0}
         Dim IV() As Byte = byKey
-        Dim outpuA As String
+        Dim output As String
         Dim inputByteArray(strText.Length) As Byte
 
         Try
@@ -291,12 +291,12 @@ Public Class Form1
             cs.Write(inputByteArray, 0, inputByteArray.Length)
             cs.FlushFinalBlock()
             Dim encoding As System.Text.Encoding = System.Text.Encoding.UTF8
-            outpuA = encoding.GetString(ms.ToArray)
+            output = encoding.GetString(ms.ToArray)
         Catch ex As Exception
             MsgBox("Can't decrypt with given key", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "SQLite Database Encryption Management")
-            outpuA = String.Empty
+            output = String.Empty
         End Try
-        Return outpuA
+        Return output
     End Function
 
     Public Shared Function ReadIni(ByVal File_INI As String, ByVal argument As String) As String
@@ -324,15 +324,15 @@ Public Class Form1
         If String.IsNullOrEmpty(plainText) Then Throw New ArgumentNullException("plainText")
         If String.IsNullOrEmpty(passPhrase) Then Throw New ArgumentNullException("passPhrase")
         Dim cipherText As String = Nothing
-        Dim Keys As RijndaelManaged = Nothing
+        Dim cipher As RijndaelManaged = Nothing
         Try
-            Dim Key As Rfc2898DeriveBytes = New Rfc2898DeriveBytes(passPhrase, Values)
-            Keys = New RijndaelManaged()
-            Keys.Key = Key.GetBytes(Keys.KeySize / 8)
-            Keys.IV = Key.GetBytes(Keys.BlockSize / 8)
-            Dim aA As ICryptoTransform = Keys.CreateEncryptor(Keys.Key, Keys.IV)
+            Dim Key As Rfc2898DeriveBytes = New Rfc2898DeriveBytes(passPhrase, Salt)
+            cipher = New RijndaelManaged()
+            cipher.Key = Key.GetBytes(cipher.KeySize / 8)
+            cipher.IV = Key.GetBytes(cipher.BlockSize / 8)
+            Dim encryptor As ICryptoTransform = cipher.CreateEncryptor(cipher.Key, cipher.IV)
             Using msEncrypt As System.IO.MemoryStream = New System.IO.MemoryStream()
-                Using csEncrypt As System.Security.Cryptography.CryptoStream = New System.Security.Cryptography.CryptoStream(msEncrypt, aA, System.Security.Cryptography.CryptoStreamMode.Write)
+                Using csEncrypt As System.Security.Cryptography.CryptoStream = New System.Security.Cryptography.CryptoStream(msEncrypt, encryptor, System.Security.Cryptography.CryptoStreamMode.Write)
                     Using swEncrypt As System.IO.StreamWriter = New System.IO.StreamWriter(csEncrypt)
                         swEncrypt.Write(plainText)
                     End Using
@@ -340,8 +340,8 @@ Public Class Form1
                 cipherText = Convert.ToBase64String(msEncrypt.ToArray())
             End Using
         Finally
-            If Not Keys Is Nothing Then
-                Keys.Clear()
+            If Not cipher Is Nothing Then
+                cipher.Clear()
             End If
         End Try
         Return cipherText
