@@ -29,7 +29,7 @@ Partial Class Form1
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.Prog = New System.Windows.Forms.ProgressBar()
         Me.WaitToEnd = New System.ComponentModel.BackgroundWorker()
-        Me.InvisibleMarker = New System.Windows.Forms.Timer(Me.components)
+        Me.FrameworkProgressTimer = New System.Windows.Forms.Timer(Me.components)
         Me.ConfigureAll = New System.ComponentModel.BackgroundWorker()
         Me.EndTimer = New System.Windows.Forms.Timer(Me.components)
         Me.WaitAWhile = New System.Windows.Forms.Label()
@@ -80,9 +80,9 @@ Partial Class Form1
         'WaitToEnd
         '
         '
-        'InvisibleMarker
+        'FrameworkProgressTimer
         '
-        Me.InvisibleMarker.Interval = 30000
+        Me.FrameworkProgressTimer.Interval = 30000
         '
         'ConfigureAll
         '
@@ -129,7 +129,7 @@ Partial Class Form1
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents Prog As System.Windows.Forms.ProgressBar
     Friend WithEvents WaitToEnd As System.ComponentModel.BackgroundWorker
-    Friend WithEvents InvisibleMarker As System.Windows.Forms.Timer
+    Friend WithEvents FrameworkProgressTimer As System.Windows.Forms.Timer
     Friend WithEvents ConfigureAll As System.ComponentModel.BackgroundWorker
     Friend WithEvents EndTimer As System.Windows.Forms.Timer
     Friend WithEvents WaitAWhile As System.Windows.Forms.Label

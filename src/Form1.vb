@@ -25,7 +25,7 @@ Public Class Form1
 
     Friend WithEvents FrameWorkDownloader As WebClient = New WebClient
     Friend WithEvents SherpaDownloader As WebClient = New WebClient
-    Private SherpaInstaller As Process
+    Private FrameworkInstaller As Process
     Dim Salt() As Byte = Encoding.ASCII.GetBytes("ENCRYPTION_SALT_PLACEHOLDER")
 
     Private Sub IBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IBut.Click
@@ -37,7 +37,7 @@ Public Class Form1
         Dim SherpaInstalled As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\Sherpa Bee")
         If IsNothing(SherpaInstalled) = True Then
             FrameInstalled = True
-            CheckFramework()
+            DownloadFramework()
         Else
             Prog.Value = 50
             DoSherpa()
@@ -51,7 +51,7 @@ Public Class Form1
 
     Private Sub WaitToEnd_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles WaitToEnd.DoWork
         Do
-        Loop Until SherpaInstaller.HasExited = True
+        Loop Until FrameworkInstaller.HasExited = True
     End Sub
 
     Private Sub SherpaDownloader_DownloadProgressChanged(ByVal sender As System.Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles SherpaDownloader.DownloadProgressChanged
@@ -81,18 +81,18 @@ Public Class Form1
         SherpaRegistry.SetValue("Publisher", "NorleRio", Microsoft.Win32.RegistryValueKind.String)
         SherpaRegistry.SetValue("UninstallString", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe""", Microsoft.Win32.RegistryValueKind.String)
         SherpaRegistry.SetValue("InstallLocation", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\", Microsoft.Win32.RegistryValueKind.String)
-        Dim SherpaExtA As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey(".sherpa")
-        SherpaExtA.SetValue("", "SherpaFile", Microsoft.Win32.RegistryValueKind.String)
-        Dim SherpaExtB As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaFile")
-        SherpaExtB.SetValue("", "Sherpa File", Microsoft.Win32.RegistryValueKind.String)
-        SherpaExtB.SetValue("EditFlags", "", Microsoft.Win32.RegistryValueKind.String)
+        Dim SherpaExtension As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey(".sherpa")
+        SherpaExtension.SetValue("", "SherpaFile", Microsoft.Win32.RegistryValueKind.String)
+        Dim SherpaFileType As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaFile")
+        SherpaFileType.SetValue("", "Sherpa File", Microsoft.Win32.RegistryValueKind.String)
+        SherpaFileType.SetValue("EditFlags", "", Microsoft.Win32.RegistryValueKind.String)
         My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaFile\DefaultIcon")
         My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaFile\shell")
         Dim ShellCommand As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaFile\shell\open\command")
         ShellCommand.SetValue("", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe"" ""%1""")
-        Dim SherpaExtD As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaMacro")
-        SherpaExtD.SetValue("", "Sherpa Macro", Microsoft.Win32.RegistryValueKind.String)
-        SherpaExtD.SetValue("EditFlags", "", Microsoft.Win32.RegistryValueKind.String)
+        Dim SherpaMacroType As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaMacro")
+        SherpaMacroType.SetValue("", "Sherpa Macro", Microsoft.Win32.RegistryValueKind.String)
+        SherpaMacroType.SetValue("EditFlags", "", Microsoft.Win32.RegistryValueKind.String)
         My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaMacro\DefaultIcon")
         My.Computer.Registry.ClassesRoot.CreateSubKey("SherpaMacro\shell")
         Dim SherpaIcon As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("Sherpa Bee.exe\DefaultIcon")
@@ -104,8 +104,8 @@ Public Class Form1
         Dim SherpaUninstallerB As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee")
         My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee\DefaultIcon")
         My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee\shell")
-        Dim SherpaUninstallerC As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee\shell\open\command")
-        SherpaUninstallerC.SetValue("", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe""")
+        Dim UninstallCommand As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee\shell\open\command")
+        UninstallCommand.SetValue("", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Uninstall.exe""")
         CreateShortCut(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe", Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Sherpa Bee", _
                        Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee")
         Dim IsOld As Boolean = False
@@ -185,21 +185,21 @@ Public Class Form1
         Loop Until LaunchCompleter.HasExited = True
     End Sub
 
-    Private Sub CheckFramework()
+    Private Sub DownloadFramework()
         FrameWorkDownloader.DownloadFileAsync(New Uri(My.Settings.FrameworkUrl), IO.Path.GetTempPath() & "Framework.exe")
     End Sub
 
     Private Sub InstallFramework()
-        SherpaInstaller = New Process
-        SherpaInstaller.StartInfo.FileName = IO.Path.GetTempPath() & "Framework.exe"
-        SherpaInstaller.StartInfo.Arguments = "SPInstallFramework"
-        SherpaInstaller.Start()
+        FrameworkInstaller = New Process
+        FrameworkInstaller.StartInfo.FileName = IO.Path.GetTempPath() & "Framework.exe"
+        FrameworkInstaller.StartInfo.Arguments = "SPInstallFramework"
+        FrameworkInstaller.Start()
         WaitToEnd.RunWorkerAsync()
-        InvisibleMarker.Enabled = True
+        FrameworkProgressTimer.Enabled = True
     End Sub
 
     Private Sub DoSherpa()
-        InvisibleMarker.Enabled = False
+        FrameworkProgressTimer.Enabled = False
         Prog.Value = 50
         If IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee") = False Then
             IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee")
@@ -210,7 +210,7 @@ Public Class Form1
         SherpaDownloader.DownloadFileAsync(New Uri(My.Settings.SherpaUrl), Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\Sherpa Bee.exe")
     End Sub
 
-    Private Sub InvisibleMarker_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvisibleMarker.Tick
+    Private Sub FrameworkProgressTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FrameworkProgressTimer.Tick
         If Prog.Value <> 50 Then
             Prog.Value = Prog.Value + 1
         End If

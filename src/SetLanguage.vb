@@ -103,7 +103,7 @@ Public Class SetLanguage
         Me.Close()
     End Sub
 
-    Private Sub Select_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SetLanguage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 End Class
