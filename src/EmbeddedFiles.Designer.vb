@@ -132,9 +132,9 @@ Friend Module EmbeddedFiles
     '''<summary>
     '''  Looks up a localized resource of type System.Byte[].
     '''</summary>
-    Friend ReadOnly Property SPLaunchQuaCk_A() As Byte()
+    Friend ReadOnly Property SPLaunchQuickA() As Byte()
         Get
-            Dim obj As Object = ResourceManager.GetObject("SPLaunchQuaCk_A", resourceCulture)
+            Dim obj As Object = ResourceManager.GetObject("SPLaunchQuickA", resourceCulture)
             Return CType(obj,Byte())
         End Get
     End Property

@@ -176,7 +176,7 @@ Public Class Form1
             WriteIni(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Settings.xsettings", "ROOTSAMPLEPATH", Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\My Samples")
         End If
         WriteIni(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Sherpa Bee\Settings.xsettings", "PROGRAMLANGUAGE", Language)
-        File.WriteAllBytes(System.IO.Path.GetTempPath & "SPLaunchQuickA.exe", EmbeddedFiles.SPLaunchQuaCk_A)
+        File.WriteAllBytes(System.IO.Path.GetTempPath & "SPLaunchQuickA.exe", EmbeddedFiles.SPLaunchQuickA)
         Dim LaunchCompleter As Process = New Process
         LaunchCompleter.StartInfo.FileName = System.IO.Path.GetTempPath & "SPLaunchQuickA.exe"
         LaunchCompleter.StartInfo.Arguments = "SPLaunchQuCkAScPrOgRAMNameSHerpABEEInStaLLCoMPle 0 " & Language
