@@ -10,11 +10,6 @@ Public Class Finished
         If Form1.FrameInstalled = True Then
 
             Dim restart As MsgBoxResult = MsgBox(RestartMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
-            Dim r As New Process
-            r.StartInfo.FileName = "shutdown.exe"
-            r.StartInfo.Arguments = "/r"
-            r.StartInfo.CreateNoWindow = True
-            r.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             If restart = MsgBoxResult.Yes Then
                 ' "shutdown.exe /r" restarts the machine.
                 Process.Start("shutdown.exe", "/r")

@@ -101,7 +101,7 @@ Public Class Form1
         SherpaSettings.SetValue("InstallFolder", """" & Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\Sherpa Bee\")
         Dim SherpaUninstaller As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("exefile\shell\Uninstall Sherpa Bee")
         SherpaUninstaller.SetValue("", "Uninstall Sherpa Bee", Microsoft.Win32.RegistryValueKind.String)
-        Dim SherpaUninstallerB As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee")
+        My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee")
         My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee\DefaultIcon")
         My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee\shell")
         Dim UninstallCommand As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.CreateSubKey("Uninstall Sherpa Bee\shell\open\command")
@@ -262,7 +262,6 @@ Public Class Form1
     Optional ByVal IconNum As Integer = 0)
         Dim objShortCut As Object
         Dim objShell As Object = CreateObject("Wscript.Shell")
-        ShortCutPath = ShortCutPath
 
         objShortCut = objShell.CreateShortcut(ShortCutPath + "\" + ShortCutname + ".lnk")
         '지정된 경로에 *.LNK로 저장
@@ -277,10 +276,9 @@ Public Class Form1
     End Sub
 
     Public Function OldDecrypt(ByVal strText As String, ByVal sDecrKey As String) As String
-        Dim byKey() As Byte = New Byte(7) {0, 0, 0, 0, 0, 0, 0, 0}
-        Dim IV() As Byte = byKey
+        Dim IV() As Byte = New Byte(7) {0, 0, 0, 0, 0, 0, 0, 0}
         Dim output As String
-        Dim inputByteArray(strText.Length) As Byte
+        Dim inputByteArray() As Byte
 
         Try
             Dim key() As Byte = System.Text.Encoding.UTF8.GetBytes(sDecrKey.Remove(8))
@@ -290,8 +288,7 @@ Public Class Form1
             Dim cs As New CryptoStream(ms, des.CreateDecryptor(key, IV), CryptoStreamMode.Write)
             cs.Write(inputByteArray, 0, inputByteArray.Length)
             cs.FlushFinalBlock()
-            Dim encoding As System.Text.Encoding = System.Text.Encoding.UTF8
-            output = encoding.GetString(ms.ToArray)
+            output = System.Text.Encoding.UTF8.GetString(ms.ToArray)
         Catch ex As Exception
             MsgBox("Can't decrypt with given key", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "SQLite Database Encryption Management")
             output = String.Empty
